@@ -117,11 +117,14 @@ Public Class frmFlightLeg
         pobFlightLeg.Altitude = CInt(txtAltitude.Text)
         If penRepeat = clsFlightPlan.eRepeatPeriod.Week Then
             pobFlightLeg.DepartureDay = cboDeparture.SelectedIndex
+            pobFlightLeg.ArrivalDay = cboArrival.SelectedIndex
         Else
-            ' Non-weekly legs carry no departure day.
+            ' Non-weekly legs carry no departure or arrival day.
             pobFlightLeg.DepartureDay = clsFlightPlanLeg.eWeekDay.None
+            pobFlightLeg.ArrivalDay = clsFlightPlanLeg.eWeekDay.None
         End If
         pobFlightLeg.DepartureTime = CDate(txtDeparture.Text)
+        pobFlightLeg.ArrivalTime = CDate(txtArrival.Text)
         pobFlightLeg.DestinationAirport = txtAirport.Text
         pobFlightLeg.FlightNumber = CInt(txtFlight.Text)
         pobFlightLeg.FixedArrivalTime = CheckBox1.Checked

@@ -240,7 +240,7 @@ Public Class frmFlightPlans
                 ' One line per listed plan holds AircraftID, registration, percent with "%", then
                 ' the repeat period and IFR/VFR as enum names. Period names HrNN become NHr, e.g.
                 ' Hr04 becomes 4Hr; other names pass unchanged.
-                Dim stFlightPlan As String = obFlightPlan.AircraftID & "," & obFlightPlan.AircraftRegistration & "," & obFlightPlan.TrafficPercent.ToString & "%," & CType(obFlightPlan.RepeatPeriod, clsFlightPlan.eRepeatPeriod).ToString.Replace("Hr01", "1Hr").Replace("Hr02", "2Hr").Replace("Hr04", "4Hr").Replace("Hr06", "6Hr").Replace("Hr08", "8Hr").Replace("Hr12", "12Hr").Replace("Hr24", "24Hr") & "," & CType(obFlightPlan.IFRVFR, clsFlightPlan.eIFRVFRType).ToString
+                Dim stFlightPlan As String = obFlightPlan.AircraftID & "," & obFlightPlan.AircraftRegistration & "," & obFlightPlan.TrafficPercent.ToString & "%," & CType(obFlightPlan.RepeatPeriod, clsFlightPlan.eRepeatPeriod).ToString.Replace("Hr01", "1Hr").Replace("Hr02", "2Hr").Replace("Hr04", "4Hr").Replace("Hr06", "6Hr").Replace("Hr08", "8Hr").Replace("Hr12", "12Hr").Replace("Hr24", "24Hr") & "," & CType(obFlightPlan.IFRVFR, clsFlightPlan.eIFRVFR).ToString
                 For Each obLeg In obFlightPlan.FlightLegs
                     ' Weekly plans prefix each time with the day number, as "day/HH:mm:ss". An "@"
                     ' before the arrival marks a fixed arrival time. "R" means the call is by

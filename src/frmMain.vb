@@ -37,7 +37,7 @@ Public Class frmMain
             ' Catch handles that case and a missing folder alike. Close does not end this method,
             ' so the lines after the Try still run.
             objRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0", False)
-            If IO.Directory.Exists(objRegistry.GetValue("Exe Path")) = False Then Throw New IO.DirectoryNotFoundException
+            If IO.Directory.Exists(objRegistry.GetValue("EXE Path")) = False Then Throw New IO.DirectoryNotFoundException
         Catch
             MsgBox("Flight Simulator Path not found!" & vbCrLf & "Edit the following Registrykey 'HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0' and insert a Valuestring 'EXE Path' with your FS2002 Path!", MsgBoxStyle.Critical)
             Me.Close()
@@ -73,7 +73,7 @@ Public Class frmMain
         StatusBar1.Text = ""
         Application.DoEvents()
         StatusBar1.Text = "Load Database to memory. This can take some time."
-        pobTraffic = New clsTraffic(Path.GetDirectoryName(Application.ExecutablePath))
+        pobTraffic = New clsTraffic(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Airports.txt"), Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Aircrafts.txt"), Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "FlightPlans.txt"))
         StatusBar1.Text = ""
         ptfChanged = False
         Beep()

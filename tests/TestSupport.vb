@@ -1,0 +1,43 @@
+Imports System.IO
+Imports Microsoft.Win32
+
+' WinForms under Mono runs its windows on one thread at a time: tests run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test helpers: an FS2002 folder that the registry value "EXE Path" points at, and a traffic
+''' database loaded from text lines through clsTraffic's own loading constructor.
+''' </summary>
+Friend Module TestSupport
+
+    Friend Const ICAONames As String = "EDDF=Frankfurt Main, Germany" & vbCrLf & "EDDM=Muenchen / Franz Josef Strauss, Germany" & vbCrLf & "EGLL=London Heathrow, United Kingdom" & vbCrLf
+
+    Friend Function NewFolder() As String
+        Dim txFolder As String = Path.Combine(Path.GetTempPath(), "tp-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(txFolder)
+        Return txFolder
+    End Function
+
+    ''' <summary>
+    ''' Makes an FS2002 folder with WEATHER/icao name.cfg and an empty aircraft folder, and points
+    ''' the registry value at it.
+    ''' </summary>
+    Friend Function NewFSFolder() As String
+        Dim txFolder As String = NewFolder()
+        Directory.CreateDirectory(Path.Combine(txFolder, "WEATHER"))
+        Directory.CreateDirectory(Path.Combine(txFolder, "aircraft"))
+        File.WriteAllText(Path.Combine(txFolder, "WEATHER", "icao name.cfg"), ICAONames)
+        Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0").SetValue("EXE Path", txFolder)
+        Return txFolder
+    End Function
+
+    Friend Function LoadTraffic(ByVal txAirports As String, ByVal txAircrafts As String, ByVal txFlightPlans As String) As clsTraffic
+        Dim txFolder As String = NewFolder()
+        NewFSFolder()
+        File.WriteAllText(Path.Combine(txFolder, "Airports.txt"), txAirports)
+        File.WriteAllText(Path.Combine(txFolder, "Aircrafts.txt"), txAircrafts)
+        File.WriteAllText(Path.Combine(txFolder, "FlightPlans.txt"), txFlightPlans)
+        Return New clsTraffic(Path.Combine(txFolder, "Airports.txt"), Path.Combine(txFolder, "Aircrafts.txt"), Path.Combine(txFolder, "FlightPlans.txt"))
+    End Function
+
+End Module
