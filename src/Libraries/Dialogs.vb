@@ -81,7 +81,7 @@ Namespace Global.MiveVia.Dialogs
         Inherits System.Windows.Forms.Form
 
         Friend WithEvents lblProduct As New Label
-        Friend WithEvents txtInfo As New TextBox
+        Friend WithEvents lblInfo As New Label
         Friend WithEvents cmdOK As New Button
 
         Public Sub New(ByVal txProductName As String, ByVal txProductVersion As String, ByVal txText As String)
@@ -96,16 +96,14 @@ Namespace Global.MiveVia.Dialogs
             lblProduct.SetBounds(12, 12, 376, 20)
             lblProduct.Font = New Font(Font, FontStyle.Bold)
             lblProduct.Text = txProductName & " " & txProductVersion
-            txtInfo.SetBounds(12, 40, 376, 136)
-            txtInfo.Multiline = True
-            txtInfo.ReadOnly = True
-            txtInfo.Text = txText
+            lblInfo.SetBounds(12, 40, 376, 136)
+            lblInfo.Text = txText
             cmdOK.SetBounds(300, 186, 88, 24)
             cmdOK.Text = "OK"
             cmdOK.DialogResult = DialogResult.OK
             AcceptButton = cmdOK
             CancelButton = cmdOK
-            Controls.AddRange(New Control() {lblProduct, txtInfo, cmdOK})
+            Controls.AddRange(New Control() {lblProduct, lblInfo, cmdOK})
         End Sub
 
     End Class
