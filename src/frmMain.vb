@@ -40,7 +40,8 @@ Public Class frmMain
             If IO.Directory.Exists(objRegistry.GetValue("EXE Path")) = False Then Throw New IO.DirectoryNotFoundException
         Catch
             MsgBox("Flight Simulator Path not found!" & vbCrLf & "Edit the following Registrykey 'HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0' and insert a Valuestring 'EXE Path' with your FS2002 Path!", MsgBoxStyle.Critical)
-            Me.Close()
+            ' Closed once Load has returned: Mono fails when a form is disposed within its own Load.
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End Try
 
         Call CheckMenues()
