@@ -117,7 +117,8 @@ Public Class frmFlightLeg
         pobFlightLeg.Altitude = CInt(txtAltitude.Text)
         If penRepeat = clsFlightPlan.eRepeatPeriod.Week Then
             pobFlightLeg.DepartureDay = cboDeparture.SelectedIndex
-            pobFlightLeg.ArrivalDay = cboArrival.SelectedIndex
+            ' An arrival that is not fixed follows the departure, its day too.
+            pobFlightLeg.ArrivalDay = IIf(CheckBox1.Checked, cboArrival.SelectedIndex, cboDeparture.SelectedIndex)
         Else
             ' Non-weekly legs carry no departure or arrival day.
             pobFlightLeg.DepartureDay = clsFlightPlanLeg.eWeekDay.None

@@ -7,20 +7,6 @@ Public Class AirportDialogsTests
     Private Const EDDF As String = "EDDF,N50 2.00,E8 34.00,364" & vbCrLf
     Private Const EDDM As String = "EDDM,N48 21.00,E11 47.00,1487" & vbCrLf
 
-    ''' <summary>
-    ''' Answers the next modal dialog of type T from a timer tick inside its modal loop.
-    ''' </summary>
-    Private Shared Sub Answer(Of T As Form)(ByVal act As Action(Of T))
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                 If frm Is Nothing Then Return
-                                 tmr.Stop()
-                                 act(frm)
-                             End Sub
-        tmr.Start()
-    End Sub
-
     <Fact>
     Public Sub NewAirportIsAddedWithItsNameFromTheICAOText()
         Dim obTraffic As clsTraffic = LoadTraffic(EDDF, "", "")

@@ -31,6 +31,21 @@ Friend Module TestSupport
         Return txFolder
     End Function
 
+    ''' <summary>
+    ''' Runs obAnswer from a timer tick, inside the modal loop, on the newest open form of type T
+    ''' that fnIs accepts, once that dialog is open.
+    ''' </summary>
+    Friend Sub Answer(Of T As Form)(ByVal obAnswer As Action(Of T), Optional ByVal fnIs As Func(Of T, Boolean) = Nothing)
+        Dim obTimer As New Timer With {.Interval = 200}
+        AddHandler obTimer.Tick, Sub()
+                                     Dim frm As T = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(ob) fnIs Is Nothing OrElse fnIs(ob))
+                                     If frm Is Nothing Then Return
+                                     obTimer.Stop()
+                                     obAnswer(frm)
+                                 End Sub
+        obTimer.Start()
+    End Sub
+
     Friend Function LoadTraffic(ByVal txAirports As String, ByVal txAircrafts As String, ByVal txFlightPlans As String) As clsTraffic
         Dim txFolder As String = NewFolder()
         NewFSFolder()
