@@ -66,6 +66,20 @@ Public Class FlightPlansTests
     End Sub
 
     <Fact>
+    Public Sub ExportsTheListedPlansInTheFileFormat()
+        Dim frmList As frmFlightPlans = OpenList(LoadTraffic(Airports, Aircrafts, Plans.Replace(",00:40:00,250,F,100", ",@00:40:00,250,F,100")))
+        Dim txFile As String = IO.Path.Combine(NewFolder(), "export.txt")
+
+        AnswerFileDialog("Export", txFile, "Save")
+        frmList.MenuItem2.PerformClick()
+
+        Assert.Equal({"AC#1,D-ABCD,100%,2Hr,IFR,00:00:00,@00:40:00,250,F,100,EDDM,01:35:00,01:55:00,250,F,101,EDDF",
+                      "AC#2,D-AIRB,50%,2Hr,IFR,00:00:00,00:40:00,250,F,200,EDDM,01:00:00,01:20:00,250,F,201,EDDF",
+                      "AC#2,G-WEEK,100%,Week,IFR,1/08:00:00,1/09:30:00,300,R,0,EGLL,1/11:00:00,1/12:30:00,300,R,0,EDDF"}, IO.File.ReadAllLines(txFile))
+        frmList.Close()
+    End Sub
+
+    <Fact>
     Public Sub PrintsALongListOnSeveralNumberedPages()
         Dim txPlans As String = ""
         For inPlan As Integer = 1 To 120

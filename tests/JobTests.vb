@@ -14,17 +14,6 @@ Public Class JobTests
     Private Const Hourly As String = "AC#1,D-AAAA,100%,12Hr,IFR,08:00:00,09:00:00,100,F,101,EDDF,10:00:00,11:00:00,100,F,102,EDDM"
     Private Const Weekly As String = "AC#3,D-BBBB,100%,WEEK,IFR,1/06:00:00,1/07:00:00,100,F,201,EGLL,1/08:00:00,1/09:30:00,100,F,202,EDDM,2/07:00:00,2/08:30:00,100,F,203,EDDF"
 
-    ''' <summary>
-    ''' Types a path into Mono's file dialog, titled by the Import item, and clicks Open.
-    ''' </summary>
-    Private Sub AnswerFileDialog(ByVal txFile As String)
-        Answer(Of Form)(Sub(frm)
-                            Dim coControls As List(Of Control) = frm.Controls.Cast(Of Control).ToList()
-                            coControls.OfType(Of ComboBox).First(Function(cbo) cbo.DropDownStyle = ComboBoxStyle.DropDown).Text = txFile
-                            coControls.OfType(Of Button).First(Function(cmd) cmd.Text = "Open").PerformClick()
-                        End Sub, Function(frm) frm.Text.StartsWith("Import"))
-    End Sub
-
     Private Function Rows(ByVal lvw As ListView) As String
         Return String.Join("|", lvw.Items.Cast(Of ListViewItem).Select(Function(obItem) String.Join(" ", obItem.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(obSub) obSub.Text))))
     End Function
@@ -67,11 +56,11 @@ Public Class JobTests
         Dim frm As New frmMain
         GetType(frmMain).GetField("pobTraffic", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frm, obTraffic)
 
-        AnswerFileDialog(Path.Combine(txFolder, "a.txt"))
+        AnswerFileDialog("Import", Path.Combine(txFolder, "a.txt"), "Open")
         frm.MenuItem12.PerformClick()
-        AnswerFileDialog(Path.Combine(txFolder, "c.txt"))
+        AnswerFileDialog("Import", Path.Combine(txFolder, "c.txt"), "Open")
         frm.MenuItem13.PerformClick()
-        AnswerFileDialog(Path.Combine(txFolder, "f.txt"))
+        AnswerFileDialog("Import", Path.Combine(txFolder, "f.txt"), "Open")
         frm.MenuItem14.PerformClick()
 
         Assert.Equal({"EDDF", "EGLL", "EDDM"}, obTraffic.Airports.Cast(Of clsAirport).Select(Function(ob) ob.ICAOCode))

@@ -46,6 +46,17 @@ Friend Module TestSupport
         obTimer.Start()
     End Sub
 
+    ''' <summary>
+    ''' Types a path into Mono's file dialog whose title starts with txTitle, and clicks txButton.
+    ''' </summary>
+    Friend Sub AnswerFileDialog(ByVal txTitle As String, ByVal txFile As String, ByVal txButton As String)
+        Answer(Of Form)(Sub(frm)
+                            Dim coControls As List(Of Control) = frm.Controls.Cast(Of Control).ToList()
+                            coControls.OfType(Of ComboBox).First(Function(cbo) cbo.DropDownStyle = ComboBoxStyle.DropDown).Text = txFile
+                            coControls.OfType(Of Button).First(Function(cmd) cmd.Text = txButton).PerformClick()
+                        End Sub, Function(frm) frm.Text.StartsWith(txTitle))
+    End Sub
+
     Friend Function LoadTraffic(ByVal txAirports As String, ByVal txAircrafts As String, ByVal txFlightPlans As String) As clsTraffic
         Dim txFolder As String = NewFolder()
         NewFSFolder()
