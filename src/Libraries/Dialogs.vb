@@ -2,14 +2,21 @@ Namespace Global.MiveVia.Dialogs
 
     ''' <summary>
     ''' A small window that shows a message at once without blocking, while its caller keeps
-    ''' working. Setting Text changes the message, not the caption; Close ends it.
+    ''' working. It runs on a thread of its own, so that it repaints while the caller is busy.
+    ''' Setting Text changes the message, not the caption; Close ends it.
     ''' </summary>
     Public Class SimpleMessageDialog
         Inherits System.Windows.Forms.Form
 
         Protected plblMessage As New Label
+        Protected pprProgress As ProgressBar = Nothing
+        Private pevShown As New Threading.ManualResetEvent(False)
 
         Public Sub New(ByVal txMessage As String, ByVal txCaption As String)
+            Me.New(txMessage, txCaption, False)
+        End Sub
+
+        Protected Sub New(ByVal txMessage As String, ByVal txCaption As String, ByVal tfProgress As Boolean)
             MyBase.New()
             MyBase.Text = txCaption
             FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
@@ -20,13 +27,25 @@ Namespace Global.MiveVia.Dialogs
             plblMessage.SetBounds(12, 12, 296, 40)
             plblMessage.Text = txMessage
             Controls.Add(plblMessage)
-            Show()
-            Refresh()
+            If tfProgress Then
+                plblMessage.Height = 20
+                pprProgress = New ProgressBar
+                pprProgress.SetBounds(12, 40, 296, 20)
+                Controls.Add(pprProgress)
+            End If
+
+            Dim obThread As New Threading.Thread(Sub() Application.Run(Me))
+            obThread.IsBackground = True
+            obThread.Start()
+            pevShown.WaitOne()
+        End Sub
+
+        Private Sub SimpleMessageDialog_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+            pevShown.Set()
         End Sub
 
         ''' <summary>
-        ''' The message shown; repainted at once, since the caller does not return to the message
-        ''' loop while it works.
+        ''' The message shown.
         ''' </summary>
         Public Overrides Property Text() As String
             Get
@@ -39,10 +58,17 @@ Namespace Global.MiveVia.Dialogs
                     MyBase.Text = Value
                     Return
                 End If
-                plblMessage.Text = Value
-                Refresh()
+                Invoke(New MethodInvoker(Sub() plblMessage.Text = Value))
             End Set
         End Property
+
+        Public Shadows Sub Close()
+            Invoke(New MethodInvoker(AddressOf CloseDialog))
+        End Sub
+
+        Private Sub CloseDialog()
+            MyBase.Close()
+        End Sub
 
     End Class
 
@@ -52,14 +78,8 @@ Namespace Global.MiveVia.Dialogs
     Public Class SimpleProgressDialog
         Inherits SimpleMessageDialog
 
-        Private pprProgress As New ProgressBar
-
         Public Sub New(ByVal txMessage As String, ByVal txCaption As String)
-            MyBase.New(txMessage, txCaption)
-            plblMessage.Height = 20
-            pprProgress.SetBounds(12, 40, 296, 20)
-            Controls.Add(pprProgress)
-            Refresh()
+            MyBase.New(txMessage, txCaption, True)
         End Sub
 
         Public Property Progress() As Double
@@ -67,8 +87,8 @@ Namespace Global.MiveVia.Dialogs
                 Return pprProgress.Value
             End Get
             Set(ByVal Value As Double)
-                pprProgress.Value = CInt(Value)
-                pprProgress.Refresh()
+                ' Only a new whole percentage is handed to the dialog's thread.
+                If CInt(Value) <> pprProgress.Value Then Invoke(New MethodInvoker(Sub() pprProgress.Value = CInt(Value)))
             End Set
         End Property
 
