@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Microsoft.Win32
 
 ''' <summary>
 ''' Aircraft titles and cruise speeds read from FS2002's aircraft.cfg files, as frmAircraft lists
@@ -7,18 +6,12 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class FSFolderTests
 
-    Private Sub WriteConfig(ByVal txFolder As String, ByVal txText As String)
-        Dim txFS As String = CStr(Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0").GetValue("EXE Path"))
-        Directory.CreateDirectory(Path.Combine(txFS, "aircraft", txFolder))
-        File.WriteAllText(Path.Combine(txFS, "aircraft", txFolder, "aircraft.cfg"), txText.Replace(vbLf, vbCrLf))
-    End Sub
-
     <Fact>
     Public Sub ListsTheTitlesAndGetsTheSpeedOfOne()
         Dim obTraffic As clsTraffic = LoadTraffic("", "", "")
-        WriteConfig("b737", "[fltsim.0]" & vbLf & "title=Boeing 737-800" & vbLf & "[fltsim.1]" & vbLf & "title= " & vbLf & "[General]" & vbLf & "Title=Boeing 737-800 Paint2" & vbLf & "cruise_speed = 447 //Knots" & vbLf)
-        WriteConfig("c172", "[fltsim.0]" & vbLf & "title=Cessna Skyhawk" & vbLf)
-        WriteConfig(Path.Combine("c172", "float"), "[fltsim.0]" & vbLf & "title=Cessna Floats" & vbLf & "cruise_speed=105" & vbLf)
+        WriteAircraftConfig("b737", "[fltsim.0]" & vbLf & "title=Boeing 737-800" & vbLf & "[fltsim.1]" & vbLf & "title= " & vbLf & "[General]" & vbLf & "Title=Boeing 737-800 Paint2" & vbLf & "cruise_speed = 447 //Knots" & vbLf)
+        WriteAircraftConfig("c172", "[fltsim.0]" & vbLf & "title=Cessna Skyhawk" & vbLf)
+        WriteAircraftConfig(Path.Combine("c172", "float"), "[fltsim.0]" & vbLf & "title=Cessna Floats" & vbLf & "cruise_speed=105" & vbLf)
         Dim frm As New frmAircraft(obTraffic)
         frm.Show()
 

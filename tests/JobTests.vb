@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports Microsoft.Win32
 
 ''' <summary>
 ''' Load and save of the three files, import, the layover rule and its lengthening, arrivals and
@@ -164,9 +163,7 @@ Public Class JobTests
     <Fact>
     Public Sub NumbersANewAircraftWithTheFirstFreeId()
         Dim obTraffic As clsTraffic = LoadTraffic(Airports, Aircrafts, "")
-        Dim txFS As String = CStr(Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0").GetValue("EXE Path"))
-        Directory.CreateDirectory(Path.Combine(txFS, "aircraft", "b737"))
-        File.WriteAllText(Path.Combine(txFS, "aircraft", "b737", "aircraft.cfg"), "[fltsim.0]" & vbCrLf & "title=Boeing 737-800" & vbCrLf)
+        WriteAircraftConfig("b737", "[fltsim.0]" & vbLf & "title=Boeing 737-800" & vbLf)
         Dim frm As New frmAircrafts(obTraffic)
         frm.Show()
 

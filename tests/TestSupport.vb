@@ -32,6 +32,16 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Writes an aircraft.cfg, its lines ended by CR LF, into txFolder of the aircraft folder of the
+    ''' FS2002 folder the registry value points at.
+    ''' </summary>
+    Friend Sub WriteAircraftConfig(ByVal txFolder As String, ByVal txText As String)
+        Dim txFS As String = CStr(Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0").GetValue("EXE Path"))
+        Directory.CreateDirectory(Path.Combine(txFS, "aircraft", txFolder))
+        File.WriteAllText(Path.Combine(txFS, "aircraft", txFolder, "aircraft.cfg"), txText.Replace(vbLf, vbCrLf))
+    End Sub
+
+    ''' <summary>
     ''' Runs obAnswer from a timer tick, inside the modal loop, on the newest open form of type T
     ''' that fnIs accepts, once that dialog is open.
     ''' </summary>
