@@ -70,12 +70,12 @@ Public Class frmFlightLeg
         Check()
     End Sub
     Private Sub txtDeparture_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDeparture.TextChanged
-        Check()
         If IsDate(txtDeparture.Text) And Not CheckBox1.Checked Then
             ' While arrival is not fixed it follows departure plus five minutes, time only, so
             ' 23:58:00 becomes 00:03:00.
             txtArrival.Text = CDate(txtDeparture.Text).AddMinutes(5).ToString("HH:mm:ss")
         End If
+        Check()
     End Sub
     Private Sub txtAltitude_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAltitude.TextChanged
         Check()

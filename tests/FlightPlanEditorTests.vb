@@ -11,10 +11,7 @@ Public Class FlightPlanEditorTests
     ''' </summary>
     Private Sub EditLeg(ByVal obButton As Button, ByVal txDeparture As String, ByVal txArrival As String, Optional ByVal inArrivalDay As Integer = 0)
         Answer(Of frmFlightLeg)(Sub(frmLeg)
-                                    ' Typed key by key: the arrival follows each departure that is a time.
-                                    For Each chKey As Char In txDeparture
-                                        frmLeg.txtDeparture.Text &= chKey
-                                    Next
+                                    If txDeparture <> "" Then frmLeg.txtDeparture.Text = txDeparture
                                     If txArrival <> "" Then
                                         frmLeg.CheckBox1.Checked = True
                                         frmLeg.txtArrival.Text = txArrival
