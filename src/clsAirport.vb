@@ -44,11 +44,12 @@ Public Class clsAirport
         inAirPortPos = ptxICAOFileText.IndexOf(ptxICAOCode, inStartPos)
         'if not found we might have a wrap around, try again from beginning
         If inAirPortPos < 0 Then inAirPortPos = ptxICAOFileText.IndexOf(ptxICAOCode)
-        ' The name is the text between the first "=" after the code and the next CR LF, so the
-        ' entry must be followed by a line break.
+        ' The name is the text between the first "=" after the code and the next CR LF, or the
+        ' end of the text on the last line.
         If Not inAirPortPos = -1 Then
             inAirPortPos = ptxICAOFileText.IndexOf("=", inAirPortPos)
             inAirPortEndPos = ptxICAOFileText.IndexOf(ControlChars.NewLine, inAirPortPos)
+            If inAirPortEndPos = -1 Then inAirPortEndPos = ptxICAOFileText.Length
             ptxAirport = ptxICAOFileText.Substring(inAirPortPos + 1, inAirPortEndPos - (inAirPortPos + 1))
             inStartPos = inAirPortEndPos
         Else
@@ -108,6 +109,7 @@ Public Class clsAirport
             If Not inAirPortPos = -1 Then
                 inAirPortPos = ptxICAOFileText.IndexOf("=", inAirPortPos)
                 inAirPortEndPos = ptxICAOFileText.IndexOf(ControlChars.NewLine, inAirPortPos)
+                If inAirPortEndPos = -1 Then inAirPortEndPos = ptxICAOFileText.Length
                 ptxAirport = ptxICAOFileText.Substring(inAirPortPos + 1, inAirPortEndPos - (inAirPortPos + 1))
 
             Else

@@ -137,7 +137,7 @@ Public Class clsFlightPlan
 
     ''' <summary>
     ''' The route starts and ends at the last leg's destination, e.g. legs to B, C, A give
-    ''' "A-B-C-A". It needs at least one leg, since oLeg is read after the loop.
+    ''' "A-B-C-A". A plan without legs gives an empty route.
     ''' </summary>
     Public ReadOnly Property FlightCruises() As String
 
@@ -145,7 +145,7 @@ Public Class clsFlightPlan
             Dim txResult As String = ""
             Dim oLeg As clsFlightPlanLeg = Nothing
 
-            If Not pcoLegs Is Nothing Then
+            If Not pcoLegs Is Nothing AndAlso pcoLegs.Count > 0 Then
                 For Each oLeg In pcoLegs
                     txResult &= "-" & oLeg.DestinationAirport
                 Next
@@ -164,7 +164,7 @@ Public Class clsFlightPlan
             Dim oLeg As clsFlightPlanLeg = Nothing
             Dim inHrs As Integer
 
-            If Not pcoLegs Is Nothing Then
+            If Not pcoLegs Is Nothing AndAlso pcoLegs.Count > 0 Then
 
                 ' Week has the value 0, so the hour-based closing time below would come out as
                 ' "-1:59". Weekly plans instead show day numbers and close at 23:59 on day 6.

@@ -68,6 +68,7 @@ Public Class clsTraffic
             ptxICAOFile = txICAOText
             ioReader.Close()
         End If
+        ckRegKey.Close()
 
         ' Paths are kept even when the file does not exist, so SaveToFiles later creates it.
         ptxAircraftsFile = txAircraftsPath
@@ -317,6 +318,7 @@ Public Class clsTraffic
                 txFile = txNewFile
                 Dim ioreader As New StreamReader(txFile)
                 Dim txContent As String = ioreader.ReadToEnd()
+                ioreader.Close()
                 ' Keys are found in the lowered copy so any casing of "title=" matches, while
                 ' values are cut from the original text to keep their casing.
                 Dim txLowerContent As String = txContent.ToLower
@@ -324,8 +326,9 @@ Public Class clsTraffic
                 Dim iPos As Integer = txLowerContent.IndexOf("title=")
 
                 Do While iPos > -1
-                    iLineFeedPos = txContent.IndexOf(ChrW(13) & ChrW(10), iPos)
-                    ' The title is the text between "title=" and the next CRLF, compared
+                    iLineFeedPos = txContent.IndexOfAny((ChrW(13) & ChrW(10)).ToCharArray, iPos)
+                    If iLineFeedPos = -1 Then iLineFeedPos = txContent.Length
+                    ' The title is the text between "title=" and the line end, compared
                     ' case-insensitively and without trimming.
                     If txPlane.ToLower = txContent.Substring(iPos + 6, iLineFeedPos - (iPos + 6)).ToLower Then
                         ' cruise_speed is searched from the start of the whole file, not from
@@ -334,13 +337,14 @@ Public Class clsTraffic
                         iPos = txLowerContent.IndexOf("cruise_speed")
                         If iPos > -1 Then
                             iPos = txLowerContent.IndexOf("=", iPos + 1)
-                            iLineFeedPos = txLowerContent.IndexOf(ChrW(13) & ChrW(10), iPos)
+                            iLineFeedPos = txLowerContent.IndexOfAny((ChrW(13) & ChrW(10)).ToCharArray, iPos)
+                            If iLineFeedPos = -1 Then iLineFeedPos = txContent.Length
                             txSpeed = txContent.Substring(iPos + 1, iLineFeedPos - (iPos + 1))
                             iPos = txSpeed.IndexOf("//")
                             If iPos > -1 Then
                                 ' Only a value followed by a "//" note is trimmed here; a
                                 ' value without one is kept as cut.
-                                txSpeed = txSpeed.Substring(1, iPos - 1).Trim
+                                txSpeed = txSpeed.Substring(0, iPos).Trim
                             End If
                         Else
                             ' A non-empty "0" marks a matched title without a speed, which
@@ -359,7 +363,6 @@ Public Class clsTraffic
                     ' title entry is read once.
                     iPos = txLowerContent.IndexOf("title=", iLineFeedPos)
                 Loop
-                ioreader.Close()
                 If txSpeed.Length > 0 Then
                     Exit For
                 End If
@@ -391,16 +394,17 @@ Public Class clsTraffic
                 txFile = txNewFile
                 Dim ioreader As New StreamReader(txFile)
                 Dim txContent As String = ioreader.ReadToEnd()
+                ioreader.Close()
                 Dim txLowerContent As String = txContent.ToLower
                 Dim iLineFeedPos As Integer
                 Dim iPos As Integer = txLowerContent.IndexOf("title=")
                 Do While iPos > -1
-                    iLineFeedPos = txContent.IndexOf(ChrW(13) & ChrW(10), iPos)
+                    iLineFeedPos = txContent.IndexOfAny((ChrW(13) & ChrW(10)).ToCharArray, iPos)
+                    If iLineFeedPos = -1 Then iLineFeedPos = txContent.Length
                     ' Blank titles are skipped; duplicate titles across files are all kept.
                     If txContent.Substring(iPos + 6, iLineFeedPos - (iPos + 6)).Trim.Length > 0 Then co.Add(txContent.Substring(iPos + 6, iLineFeedPos - (iPos + 6)).Trim)
                     iPos = txLowerContent.IndexOf("title=", iLineFeedPos)
                 Loop
-                ioreader.Close()
             Next
         Next
     End Sub

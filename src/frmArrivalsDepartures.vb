@@ -268,17 +268,15 @@ Partial Public Class frmArrivalsDepartures
                 If lvwEnum.Tag Is pobFlightPlan Then
                     lvwEnum.Selected = True
                     lvwEnum.Focused = True
+                    ' Brought into view without keystrokes, which before the form is shown would go
+                    ' to the calling window.
+                    lvwEnum.EnsureVisible()
                     Exit For
                 End If
             Next
 
-            ' The list needs the focus because SendKeys goes to the focused control.
+            ' The list takes the focus, so the arrow keys move from the selected row.
             lvwArrDep.Select()
-
-            ' Moving up and back down brings the focused row into view. If that row is the first
-            ' one, the focus ends on the second row.
-            SendKeys.SendWait("{UP}")
-            SendKeys.SendWait("{DOWN}")
         End If
     End Sub
     Private Sub cboWeekday_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboWeekday.SelectedIndexChanged, cboMode.SelectedIndexChanged
@@ -299,15 +297,17 @@ Partial Public Class frmArrivalsDepartures
 
         If IsNothing(Me.lvwArrDep.FocusedItem) = True Then MsgBox("Please select first a Flightplan!", MsgBoxStyle.Exclamation) : Exit Sub
 
-        ' The index is saved before Init rebuilds the list. The row is then restored by its
-        ' position, not by its flight plan.
-        Dim intCurrentIndex As Integer = Me.lvwArrDep.FocusedItem.Index
+        ' Once Init has rebuilt the list, the row is restored by its flight plan, as its first row
+        ' there: the edit can change the plan's rows and so the positions.
+        Dim intCurrentIndex As Integer
         Dim objFlightPlan As New frmFlightPlan(Me.pobTraffic, Me.pobAirport.ICAOCode, Nothing)
         ' Each row's Tag holds the clsFlightPlan it was built from.
         objFlightPlan.FlightPlan = Me.lvwArrDep.FocusedItem.Tag
 
         If objFlightPlan.ShowDialog() = DialogResult.OK Then
             Me.Init()
+            intCurrentIndex = Me.lvwArrDep.Items.Cast(Of ListViewItem).ToList.FindIndex(Function(lvwItem) lvwItem.Tag Is objFlightPlan.FlightPlan)
+            If intCurrentIndex = -1 Then Exit Sub
             Me.lvwArrDep.Items.Item(intCurrentIndex).Focused = True
             Me.lvwArrDep.Items.Item(intCurrentIndex).Selected = True
             Me.lvwArrDep.Select()

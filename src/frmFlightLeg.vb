@@ -52,6 +52,7 @@ Public Class frmFlightLeg
         If obAirportForm.ShowDialog = DialogResult.OK Then
             txtAirport.Text = obAirportForm.AirportItem.ICAOCode
         End If
+        obAirportForm.Dispose()
     End Sub
     Private Sub Check()
         Dim blnValid As Boolean

@@ -75,13 +75,14 @@ Public Class frmFlightPlans
             Next
             If blnAirportMatch Then
 
+                Dim txTitle As String = ""
                 For Each obAircraft In pobTraffic.Aircrafts
-                    If obFlightPlan.AircraftID = obAircraft.ID Then Exit For
+                    If obFlightPlan.AircraftID = obAircraft.ID Then txTitle = obAircraft.Title : Exit For
                 Next
 
                 ' The title comes from the first aircraft whose ID equals the plan's AircraftID,
-                ' with double quotes removed.
-                obLVI = lvwFlights.Items.Add(obAircraft.Title.Replace(ControlChars.Quote, ""))
+                ' with double quotes removed; it stays empty when none matches.
+                obLVI = lvwFlights.Items.Add(txTitle.Replace(ControlChars.Quote, ""))
                 obLVI.SubItems.Add(obFlightPlan.AircraftRegistration)
                 obLVI.SubItems.Add(obFlightPlan.RepeatPeriod.ToString)
 
@@ -106,7 +107,7 @@ Public Class frmFlightPlans
                             ' " / " and " - " are tightened to "/" and "-". Codes not found stay
                             ' as they are.
                             intCharIndex = pobTraffic.ICAOFileText.IndexOf(saCruises(inNdx))
-                            If intCharIndex > -1 Then
+                            If intCharIndex > -1 And saCruises(inNdx) <> "" Then
                                 intNameStartIndex = pobTraffic.ICAOFileText.IndexOf("=", intCharIndex)
                                 intNameEndIndex = pobTraffic.ICAOFileText.IndexOf(",", intNameStartIndex)
                                 saCruises(inNdx) = pobTraffic.ICAOFileText.Substring(intNameStartIndex + 1, intNameEndIndex - (intNameStartIndex + 1)).Replace(" / ", "/").Replace(" - ", "-")
@@ -427,9 +428,9 @@ Public Class frmFlightPlans
             ' The row position is advanced before the check, so a row that does not fit is not
             ' drawn here. pinPrintItem points at it and the next page starts with it.
             flTitleHeight = flTitleHeight + flLineHeight
-            If flTitleHeight > e.MarginBounds.Height - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Height * 1.5 Then
+            If flTitleHeight > e.MarginBounds.Bottom - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Height * 1.5 Then
                 'We have more lines to print
-                e.Graphics.DrawString("Page " & pinPageNumber.ToString, fontLine, Brushes.Black, e.MarginBounds.Right - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Width, e.MarginBounds.Height - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Height)
+                e.Graphics.DrawString("Page " & pinPageNumber.ToString, fontLine, Brushes.Black, e.MarginBounds.Right - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Width, e.MarginBounds.Bottom - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Height)
                 e.HasMorePages = True
                 pinPrintItem = inLine
                 pinPageNumber += 1
@@ -467,7 +468,7 @@ Public Class frmFlightPlans
         ' page. An empty list still prints one page with the title, headers and page number.
         If inLine > lvwFlights.Items.Count - 1 Then
             'No more lines
-            e.Graphics.DrawString("Page " & pinPageNumber.ToString, fontLine, Brushes.Black, e.MarginBounds.Right - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Width, e.MarginBounds.Height - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Height)
+            e.Graphics.DrawString("Page " & pinPageNumber.ToString, fontLine, Brushes.Black, e.MarginBounds.Right - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Width, e.MarginBounds.Bottom - e.Graphics.MeasureString("Page " & pinPageNumber.ToString, fontLine).Height)
             e.HasMorePages = False
         End If
     End Sub

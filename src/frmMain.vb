@@ -38,6 +38,7 @@ Public Class frmMain
             ' so the lines after the Try still run.
             objRegistry = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0", False)
             If IO.Directory.Exists(objRegistry.GetValue("EXE Path")) = False Then Throw New IO.DirectoryNotFoundException
+            objRegistry.Close()
         Catch
             MsgBox("Flight Simulator Path not found!" & vbCrLf & "Edit the following Registrykey 'HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0' and insert a Valuestring 'EXE Path' with your FS2002 Path!", MsgBoxStyle.Critical)
             ' Closed once Load has returned: Mono fails when a form is disposed within its own Load.
@@ -264,6 +265,7 @@ Public Class frmMain
         ' working directory.
         strTraffic = Path.Combine(CStr(objRegistry.GetValue("EXE Path", "")), "SCENEDB\atc\scenery\traffic.bgl")
         strOriginal = Path.Combine(CStr(objRegistry.GetValue("EXE Path", "")), "SCENEDB\atc\scenery\traffic.sik")
+        objRegistry.Close()
         Try
             File.Copy(strOriginal, strTraffic, True)
             MenuItem3_Click(sender, e)
@@ -281,6 +283,7 @@ Public Class frmMain
         ' The .bbb copy holds the traffic file without user additions. Restoring it discards every
         ' added flight plan, hence the confirmation.
         strOriginal = Path.Combine(CStr(objRegistry.GetValue("EXE Path", "")), "SCENEDB\atc\scenery\traffic_ORIGINAL.bbb")
+        objRegistry.Close()
         If MsgBox("Delete all flight plans you added?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
 
             Try

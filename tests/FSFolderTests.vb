@@ -12,11 +12,13 @@ Public Class FSFolderTests
         WriteAircraftConfig("b737", "[fltsim.0]" & vbLf & "title=Boeing 737-800" & vbLf & "[fltsim.1]" & vbLf & "title= " & vbLf & "[General]" & vbLf & "Title=Boeing 737-800 Paint2" & vbLf & "cruise_speed = 447 //Knots" & vbLf)
         WriteAircraftConfig("c172", "[fltsim.0]" & vbLf & "title=Cessna Skyhawk" & vbLf)
         WriteAircraftConfig(Path.Combine("c172", "float"), "[fltsim.0]" & vbLf & "title=Cessna Floats" & vbLf & "cruise_speed=105" & vbLf)
+        ' The last line ends without a line break.
+        WriteAircraftConfig("dash8", "[General]" & vbLf & "cruise_speed=270 //Knots" & vbLf & "[fltsim.0]" & vbLf & "title=Dash 8")
         Dim frm As New frmAircraft(obTraffic)
         frm.Show()
 
         ' Blank titles are left out; a subfolder's titles come before its folder's.
-        Assert.Equal({"Boeing 737-800", "Boeing 737-800 Paint2", "Cessna Floats", "Cessna Skyhawk"}, frm.ComboBox1.Items.Cast(Of String))
+        Assert.Equal({"Boeing 737-800", "Boeing 737-800 Paint2", "Cessna Floats", "Cessna Skyhawk", "Dash 8"}, frm.ComboBox1.Items.Cast(Of String))
         Dim taTitles() As String = obTraffic.GetAircrafts()
         Assert.True(Array.IndexOf(taTitles, "Cessna Floats") < Array.IndexOf(taTitles, "Cessna Skyhawk"))
 
@@ -27,6 +29,9 @@ Public Class FSFolderTests
         frm.ComboBox1.Text = "Cessna Floats"
         frm.Button2.PerformClick()
         Assert.Equal("105", frm.txtSpeed.Text)
+        frm.ComboBox1.Text = "Dash 8"
+        frm.Button2.PerformClick()
+        Assert.Equal("270", frm.txtSpeed.Text)
 
         ' A title without a speed gives 0, an empty or unknown one nothing, and Save needs a number.
         frm.ComboBox1.Text = "Cessna Skyhawk"

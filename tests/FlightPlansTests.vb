@@ -50,6 +50,27 @@ Public Class FlightPlansTests
     End Sub
 
     <Fact>
+    Public Sub ListsAPlanWithoutTitleWhenNoAircraftHasItsId()
+        Dim txPlan As String = "AC#9,D-LOST,100%,2Hr,IFR,00:00:00,00:40:00,250,F,100,EDDF" & vbCrLf
+        Dim frm As frmFlightPlans = OpenList(LoadTraffic(Airports, Aircrafts, Plans & txPlan))
+        Assert.Equal({"Boeing 737-400", "Airbus A321", "Airbus A321", ""}, Column(frm, 0))
+        frm.Close()
+
+        frm = OpenList(LoadTraffic(Airports, "", txPlan))
+        Assert.Equal({""}, Column(frm, 0))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub APlanWithoutLegsHasAnEmptyRouteAndStops()
+        For Each txPlan As String In {"AC#1,D-NEW,100%,2Hr,IFR", "AC#1,D-NEW,100%,WEEK,IFR"}
+            Dim obPlan As New clsFlightPlan(txPlan)
+            Assert.Equal("", obPlan.FlightCruises)
+            Assert.Equal("", obPlan.TimeOfStops)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub MarksTooShortStopsAndDeletesSelectedPlans()
         Dim obTraffic As clsTraffic = LoadTraffic(Airports, Aircrafts, Plans)
         Dim frm As frmFlightPlans = OpenList(obTraffic)

@@ -127,6 +127,26 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub EditingAPlanFromTheListSelectsItsFirstRowAgain()
+        Dim obTraffic As clsTraffic = LoadTraffic(Airports, Aircrafts, Hourly & vbCrLf & Weekly & vbCrLf)
+        Dim frm As New frmArrivalsDepartures(obTraffic, obTraffic.Airports(1))
+        frm.Show()
+        frm.cboWeekday.SelectedIndex = 1
+        frm.lvwArrDep.Items(4).Focused = True
+
+        ' Repeated daily instead of every 12 hours, the plan keeps two of its four rows.
+        Answer(Of frmFlightPlan)(Sub(frmPlan)
+                                     frmPlan.cboRepeat.SelectedItem = clsFlightPlan.eRepeatPeriod.Hr24
+                                     frmPlan.cmdSave.PerformClick()
+                                 End Sub)
+        frm.cmdEdit.PerformClick()
+
+        Assert.Equal("08:00:00 Departure D-AAAA EDDF|09:30:00 Arrival D-BBBB EGLL|11:00:00 Arrival D-AAAA EDDF", Rows(frm.lvwArrDep))
+        Assert.Equal({0}, frm.lvwArrDep.SelectedIndices.Cast(Of Integer))
+        frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub MarksArrivalsLessThanTwoMinutesApartInRed()
         Dim obTraffic As clsTraffic = LoadTraffic(Airports, Aircrafts, Hourly & vbCrLf & Weekly & vbCrLf &
             "AC#1,D-CCCC,100%,24Hr,IFR,10:00:00,11:01:30,100,F,1,EDDM,12:00:00,13:00:00,100,F,2,EGLL,22:00:00,23:02:00,100,F,3,EDDM" & vbCrLf)
