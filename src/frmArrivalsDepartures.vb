@@ -297,16 +297,17 @@ Partial Public Class frmArrivalsDepartures
 
         If IsNothing(Me.lvwArrDep.FocusedItem) = True Then MsgBox("Please select first a Flightplan!", MsgBoxStyle.Exclamation) : Exit Sub
 
-        ' Once Init has rebuilt the list, the row is restored by its flight plan, as its first row
-        ' there: the edit can change the plan's rows and so the positions.
-        Dim intCurrentIndex As Integer
+        ' The index is saved before Init rebuilds the list. The row is then restored by its
+        ' position while that row still shows the edited plan; as the edit can change the plan's
+        ' rows, the plan's first row is taken otherwise.
+        Dim intCurrentIndex As Integer = Me.lvwArrDep.FocusedItem.Index
         Dim objFlightPlan As New frmFlightPlan(Me.pobTraffic, Me.pobAirport.ICAOCode, Nothing)
         ' Each row's Tag holds the clsFlightPlan it was built from.
         objFlightPlan.FlightPlan = Me.lvwArrDep.FocusedItem.Tag
 
         If objFlightPlan.ShowDialog() = DialogResult.OK Then
             Me.Init()
-            intCurrentIndex = Me.lvwArrDep.Items.Cast(Of ListViewItem).ToList.FindIndex(Function(lvwItem) lvwItem.Tag Is objFlightPlan.FlightPlan)
+            If intCurrentIndex >= Me.lvwArrDep.Items.Count OrElse Not Me.lvwArrDep.Items.Item(intCurrentIndex).Tag Is objFlightPlan.FlightPlan Then intCurrentIndex = Me.lvwArrDep.Items.Cast(Of ListViewItem).ToList.FindIndex(Function(lvwItem) lvwItem.Tag Is objFlightPlan.FlightPlan)
             If intCurrentIndex = -1 Then Exit Sub
             Me.lvwArrDep.Items.Item(intCurrentIndex).Focused = True
             Me.lvwArrDep.Items.Item(intCurrentIndex).Selected = True

@@ -127,7 +127,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub EditingAPlanFromTheListSelectsItsFirstRowAgain()
+    Public Sub EditingAPlanThatLosesTheFocusedRowSelectsItsFirstRow()
         Dim obTraffic As clsTraffic = LoadTraffic(Airports, Aircrafts, Hourly & vbCrLf & Weekly & vbCrLf)
         Dim frm As New frmArrivalsDepartures(obTraffic, obTraffic.Airports(1))
         frm.Show()
