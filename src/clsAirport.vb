@@ -5,7 +5,7 @@ Public Class clsAirport
     Private ptxICAOCode As String = ""
     Private ptxAirport As String = ""
     Private ptxFixLatitude As String = ""
-    Private ptxFixLongitute As String = ""
+    Private ptxFixLongitude As String = ""
     Private pinElevation As Integer = 0
     Private ptxICAOFileText As String = ""
 
@@ -58,11 +58,11 @@ Public Class clsAirport
         End If
 
         ptxFixLatitude = taCoordinates(1)
-        ptxFixLongitute = taCoordinates(2)
+        ptxFixLongitude = taCoordinates(2)
 
         ' Replaces "60.00" wherever it occurs in the coordinate text, not only at the end.
         ptxFixLatitude = ptxFixLatitude.Replace("60.00", "00.00")
-        ptxFixLongitute = ptxFixLongitute.Replace("60.00", "00.00")
+        ptxFixLongitude = ptxFixLongitude.Replace("60.00", "00.00")
 
         ' CInt rounds a decimal elevation to even, e.g. "12.5" becomes 12, and throws on
         ' non-numeric text.
@@ -131,10 +131,10 @@ Public Class clsAirport
 
     Public Property Longitude() As String
         Get
-            Return ptxFixLongitute
+            Return ptxFixLongitude
         End Get
         Set(ByVal Value As String)
-            ptxFixLongitute = Value
+            ptxFixLongitude = Value
         End Set
     End Property
 

@@ -204,15 +204,15 @@ Public Class clsFlightPlan
             Dim enResult As eWarning = eWarning.None
 
             Dim inPos As Integer = 0
-            Dim tiDepartureTime As System.DateTime
+            Dim tiArrivalTime As System.DateTime
 
             For inPos = 0 To pcoLegs.Count - 2
-                tiDepartureTime = pcoLegs(inPos).ArrivalTime
+                tiArrivalTime = pcoLegs(inPos).ArrivalTime
                 ' Flags a departure less than 50 minutes after the previous arrival. Only adjacent
                 ' legs in collection order are compared, and only when the weekdays match. Without
                 ' weekdays both are None, so every pair is checked. The pair from the last leg
                 ' back to the first is not tested.
-                If tiDepartureTime.AddMinutes(50) > pcoLegs(inPos + 1).DepartureTime And pcoLegs(inPos).ArrivalDay = pcoLegs(inPos + 1).DepartureDay Then
+                If tiArrivalTime.AddMinutes(50) > pcoLegs(inPos + 1).DepartureTime And pcoLegs(inPos).ArrivalDay = pcoLegs(inPos + 1).DepartureDay Then
                     enResult = eWarning.StayTooShort
                     Exit For
                 End If
@@ -228,20 +228,20 @@ Public Class clsFlightPlan
     Public ReadOnly Property ErrorLegIndex() As Integer
         Get
             Dim inPos As Integer = -1
-            Dim tiDepartureTime As System.DateTime
+            Dim tiArrivalTime As System.DateTime
             Dim tfStatus As Boolean = False
 
             ' Same test as ErrorCode, so both must change together. The result is the index of the
             ' later leg, e.g. 1 when legs 0 and 1 clash, and -1 with fewer than two legs.
             For inPos = 0 To pcoLegs.Count - 2
-                tiDepartureTime = pcoLegs(inPos).ArrivalTime
-                If tiDepartureTime.AddMinutes(50) > pcoLegs(inPos + 1).DepartureTime And pcoLegs(inPos).ArrivalDay = pcoLegs(inPos + 1).DepartureDay Then
+                tiArrivalTime = pcoLegs(inPos).ArrivalTime
+                If tiArrivalTime.AddMinutes(50) > pcoLegs(inPos + 1).DepartureTime And pcoLegs(inPos).ArrivalDay = pcoLegs(inPos + 1).DepartureDay Then
                     tfStatus = True
                     Exit For
                 End If
             Next
             If tfStatus Then
-                Return CInt(inPos + 1)
+                Return inPos + 1
             Else
                 Return -1
             End If

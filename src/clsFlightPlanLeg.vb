@@ -29,7 +29,7 @@ Public Class clsFlightPlanLeg
     ''' A leading "@" is dropped, and recorded only for the arrival. The parameters are ByRef, so
     ''' the stripped strings are written back to the caller's variables.
     ''' </summary>
-    Public Sub New(ByRef txDepartureTime As String, ByRef txArrivalTime As String, ByRef txCruises As String, ByRef txFORR As String, ByRef txFlighNumber As String, ByRef txDestinationAirport As String, ByRef obFlightPlan As clsFlightPlan)
+    Public Sub New(ByRef txDepartureTime As String, ByRef txArrivalTime As String, ByRef txAltitude As String, ByRef txFORR As String, ByRef txFlightNumber As String, ByRef txDestinationAirport As String, ByRef obFlightPlan As clsFlightPlan)
         MyClass.New(obFlightPlan)
 
         Dim taParts() As String
@@ -62,7 +62,7 @@ Public Class clsFlightPlanLeg
             penArrivalDay = eWeekDay.None
         End If
 
-        pinAltitude = CInt(txCruises)
+        pinAltitude = CInt(txAltitude)
 
         ' Case-sensitive; any other letter keeps the AircraftRegistration default.
         Select Case txFORR
@@ -72,7 +72,7 @@ Public Class clsFlightPlanLeg
                 penFORR = eAircraftCall.AircraftRegistration
         End Select
 
-        pinFlightNumber = CInt(txFlighNumber)
+        pinFlightNumber = CInt(txFlightNumber)
         ptxDestinationAirport = txDestinationAirport
 
     End Sub

@@ -54,7 +54,7 @@ Public Class clsTraffic
         ' Load in memory
         Dim coLoadMessage As New MiveVia.Dialogs.SimpleMessageDialog("", "Loading Database to Memory ...")
         Dim txICAOText As String = ""
-        Dim iAirportID As Integer = 0
+        Dim iStartPos As Integer = 0
 
         Dim ckRegKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft Games\Flight Simulator\8.0", False)
         ' The aircraft folder is the "aircraft" subfolder of the simulator's EXE Path, used by
@@ -62,8 +62,8 @@ Public Class clsTraffic
         ptxAircraftFolder = Path.Combine(CStr(ckRegKey.GetValue("EXE Path", "")), "aircraft")
         ' icao name.cfg is optional; without it every airport is built with an empty ICAO
         ' text.
-        If System.IO.File.Exists(Path.Combine(CStr((ckRegKey.GetValue("EXE Path", ""))), "WEATHER\icao name.cfg")) = True Then
-            Dim ioReader As New StreamReader(Path.Combine(CStr((ckRegKey.GetValue("EXE Path", ""))), "WEATHER\icao name.cfg"))
+        If System.IO.File.Exists(Path.Combine(CStr(ckRegKey.GetValue("EXE Path", "")), "WEATHER\icao name.cfg")) = True Then
+            Dim ioReader As New StreamReader(Path.Combine(CStr(ckRegKey.GetValue("EXE Path", "")), "WEATHER\icao name.cfg"))
             txICAOText = ioReader.ReadToEnd()
             ptxICAOFile = txICAOText
             ioReader.Close()
@@ -73,7 +73,7 @@ Public Class clsTraffic
         ' Paths are kept even when the file does not exist, so SaveToFiles later creates it.
         ptxAircraftsFile = txAircraftsPath
         ptxAirportsFile = txAirportsPath
-        ptxFlighPlansFile = txFlightPlansPath
+        ptxFlightPlansFile = txFlightPlansPath
 
         ' Airports
         If System.IO.File.Exists(txAirportsPath) = True Then
@@ -83,7 +83,7 @@ Public Class clsTraffic
 
             ' One record per line; a missing file leaves its collection empty without error.
             Do While IsNothing(txLine) = False
-                pcoAirports.Add(New clsAirport(txLine, txICAOText, iAirportID))
+                pcoAirports.Add(New clsAirport(txLine, txICAOText, iStartPos))
                 iCounter = iCounter + 1
                 ' Airports report progress every 25 lines, aircraft and flight plans every
                 ' 100.
@@ -100,13 +100,13 @@ Public Class clsTraffic
         If System.IO.File.Exists(txAircraftsPath) = True Then
             Dim ioReader As New StreamReader(txAircraftsPath)
             Dim txLine As String = ioReader.ReadLine()
-            Dim iCyCle As Integer = 0
+            Dim iCycle As Integer = 0
 
             Do While IsNothing(txLine) = False
                 pcoAircrafts.Add(New clsAircraft(txLine))
-                iCyCle += 1
-                If iCyCle Mod 100 = 0 Then
-                    coLoadMessage.Text = "Loading Aircrafts in Memory" & " ..." & ChrW(13) & ChrW(10) & "(" & iCyCle.ToString & " Aircrafts loaded" & ")"
+                iCycle += 1
+                If iCycle Mod 100 = 0 Then
+                    coLoadMessage.Text = "Loading Aircrafts in Memory" & " ..." & ChrW(13) & ChrW(10) & "(" & iCycle.ToString & " Aircrafts loaded" & ")"
                 End If
                 txLine = ioReader.ReadLine()
             Loop
@@ -117,13 +117,13 @@ Public Class clsTraffic
         If System.IO.File.Exists(txFlightPlansPath) = True Then
             Dim ioReader As New StreamReader(txFlightPlansPath)
             Dim txLine As String = ioReader.ReadLine()
-            Dim iCyCle As Integer = 0
+            Dim iCycle As Integer = 0
 
             Do While IsNothing(txLine) = False
                 pcoFlightPlans.Add(New clsFlightPlan(txLine))
-                iCyCle += 1
-                If iCyCle Mod 100 = 0 Then
-                    coLoadMessage.Text = "Loading FlightPlans in Memory" & " ..." & ChrW(13) & ChrW(10) & "(" & iCyCle.ToString & " Flightplans loaded" & ")"
+                iCycle += 1
+                If iCycle Mod 100 = 0 Then
+                    coLoadMessage.Text = "Loading FlightPlans in Memory" & " ..." & ChrW(13) & ChrW(10) & "(" & iCycle.ToString & " Flightplans loaded" & ")"
                 End If
                 txLine = ioReader.ReadLine()
             Loop
@@ -179,7 +179,7 @@ Public Class clsTraffic
         End If
         ioWriter.Close()
         ' FlightPlans
-        ioWriter = New StreamWriter(ptxFlighPlansFile)
+        ioWriter = New StreamWriter(ptxFlightPlansFile)
 
         If Not IsNothing(pcoFlightPlans) Then
             For Each coNewFlightPlan In pcoFlightPlans
@@ -240,7 +240,7 @@ Public Class clsTraffic
     ''' With the parameterless constructor these stay empty, so saving and the aircraft scans
     ''' need the loading constructor first.
     ''' </summary>
-    Dim ptxFlighPlansFile As String = ""
+    Dim ptxFlightPlansFile As String = ""
     Dim ptxICAOFile As String = ""
     Dim ptxAircraftsFile As String = ""
     Dim ptxAirportsFile As String = ""
@@ -252,12 +252,12 @@ Public Class clsTraffic
     ''' Nothing when none are found, and caches the result for FSAircrafts.
     ''' </summary>
     Public Function GetAircrafts() As String()
-        Dim ioDirectory As ArrayList = New ArrayList
+        Dim coTitles As ArrayList = New ArrayList
         Dim txAircrafts() As String
 
-        Call GetAircraftFiles(ptxAircraftFolder, ioDirectory)
-        If ioDirectory.Count > 0 Then
-            ReDim txAircrafts(ioDirectory.Count - 1)
+        Call GetAircraftFiles(ptxAircraftFolder, coTitles)
+        If coTitles.Count > 0 Then
+            ReDim txAircrafts(coTitles.Count - 1)
         Else
             ' With no titles the loop below does not run, so Nothing is returned and cached.
             txAircrafts = Nothing
@@ -265,8 +265,8 @@ Public Class clsTraffic
 
         Dim iCounter As Integer = 0
 
-        For iCounter = 0 To ioDirectory.Count - 1
-            txAircrafts(iCounter) = CStr(ioDirectory(iCounter))
+        For iCounter = 0 To coTitles.Count - 1
+            txAircrafts(iCounter) = CStr(coTitles(iCounter))
         Next
         ptxTempAircrafts = txAircrafts
         Return txAircrafts
@@ -304,19 +304,15 @@ Public Class clsTraffic
 
     Private Sub GetSpeedForPlaneFiles(ByRef txDirectory As String, ByRef txPlane As String, ByRef txSpeed As String)
         Dim txFiles() As String
-        Dim txFile As String = Nothing
         Dim txDirectories() As String
-        Dim txSubDirectory As String = Nothing
 
         ' Only subfolders of txDirectory are searched for aircraft.cfg, never txDirectory
         ' itself.
         txDirectories = Directory.GetDirectories(txDirectory)
         For Each txNewDirectory As String In txDirectories
-            txSubDirectory = txNewDirectory
-            txFiles = Directory.GetFiles(txSubDirectory, "aircraft.cfg")
+            txFiles = Directory.GetFiles(txNewDirectory, "aircraft.cfg")
             For Each txNewFile As String In txFiles
-                txFile = txNewFile
-                Dim ioreader As New StreamReader(txFile)
+                Dim ioreader As New StreamReader(txNewFile)
                 Dim txContent As String = ioreader.ReadToEnd()
                 ioreader.Close()
                 ' Keys are found in the lowered copy so any casing of "title=" matches, while
@@ -372,27 +368,23 @@ Public Class clsTraffic
             End If
             ' The folder's own aircraft.cfg files are checked before its subfolders, so the
             ' first match in that depth-first order wins.
-            Call GetSpeedForPlaneFiles(txSubDirectory, txPlane, txSpeed)
+            Call GetSpeedForPlaneFiles(txNewDirectory, txPlane, txSpeed)
         Next
     End Sub
 
-    Private Sub GetAircraftFiles(ByRef txDirectory As String, ByRef co As ArrayList)
+    Private Sub GetAircraftFiles(ByRef txDirectory As String, ByRef coTitles As ArrayList)
         Dim txFiles() As String
-        Dim txFile As String = Nothing
         Dim txDirectories() As String
-        Dim txSubDirectory As String = Nothing
 
         ' Only subfolders of txDirectory are read, never txDirectory itself.
         txDirectories = Directory.GetDirectories(txDirectory)
         For Each txNewDirectory As String In txDirectories
-            txSubDirectory = txNewDirectory
             ' Subfolders are scanned before this folder's aircraft.cfg, so deeper titles come
             ' first in the list.
-            Call GetAircraftFiles(txSubDirectory, co)
-            txFiles = Directory.GetFiles(txSubDirectory, "aircraft.cfg")
+            Call GetAircraftFiles(txNewDirectory, coTitles)
+            txFiles = Directory.GetFiles(txNewDirectory, "aircraft.cfg")
             For Each txNewFile As String In txFiles
-                txFile = txNewFile
-                Dim ioreader As New StreamReader(txFile)
+                Dim ioreader As New StreamReader(txNewFile)
                 Dim txContent As String = ioreader.ReadToEnd()
                 ioreader.Close()
                 Dim txLowerContent As String = txContent.ToLower
@@ -402,7 +394,7 @@ Public Class clsTraffic
                     iLineFeedPos = txContent.IndexOfAny((ChrW(13) & ChrW(10)).ToCharArray, iPos)
                     If iLineFeedPos = -1 Then iLineFeedPos = txContent.Length
                     ' Blank titles are skipped; duplicate titles across files are all kept.
-                    If txContent.Substring(iPos + 6, iLineFeedPos - (iPos + 6)).Trim.Length > 0 Then co.Add(txContent.Substring(iPos + 6, iLineFeedPos - (iPos + 6)).Trim)
+                    If txContent.Substring(iPos + 6, iLineFeedPos - (iPos + 6)).Trim.Length > 0 Then coTitles.Add(txContent.Substring(iPos + 6, iLineFeedPos - (iPos + 6)).Trim)
                     iPos = txLowerContent.IndexOf("title=", iLineFeedPos)
                 Loop
             Next
