@@ -71,7 +71,7 @@ Public Class frmMain
         End If
         Application.DoEvents()
         StatusBar1.Text = "Decompile FS2002 Database ..."
-        Shell(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "TDecompiler.exe /np"), 1, True)
+        Shell(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "TDecompiler.exe /np"), AppWinStyle.NormalFocus, True)
         StatusBar1.Text = ""
         Application.DoEvents()
         StatusBar1.Text = "Load Database to memory. This can take some time."
@@ -90,7 +90,7 @@ Public Class frmMain
         Application.DoEvents()
         StatusBar1.Text = "Save Database and Compile FS2002 Database ..."
         pobTraffic.SaveToFiles()
-        Shell(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "TCompiler.exe"), 1, True)
+        Shell(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "TCompiler.exe"), AppWinStyle.NormalFocus, True)
         StatusBar1.Text = ""
         Beep()
         Call CheckMenues()
@@ -157,7 +157,6 @@ Public Class frmMain
     Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
         Dim strLines As String
         Dim objReader As StreamReader
-        Dim i As Integer
 
         OpenFileDialog1.Title = "Import FlightPlans"
         OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
@@ -169,12 +168,10 @@ Public Class frmMain
             objReader = New StreamReader(OpenFileDialog1.FileName)
             strLines = objReader.ReadLine
 
-            i = 0
             Do While IsNothing(strLines) = False
                 ' Each line of the file becomes one flight plan. An empty file adds nothing.
                 Call pobTraffic.FlightPlans.Add(New clsFlightPlan(strLines))
 
-                i = i + 1
                 strLines = objReader.ReadLine
             Loop
 
@@ -188,22 +185,19 @@ Public Class frmMain
 
         Dim strLines As String
         Dim objReader As StreamReader
-        Dim i, ID As Integer
+        Dim intStartPos As Integer
 
         OpenFileDialog1.Title = "Import Airports"
         OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
 
-        ' A value of 1 equals DialogResult.OK.
-        If OpenFileDialog1.ShowDialog = 1 Then
+        If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             ptfChanged = True
             objReader = New StreamReader(OpenFileDialog1.FileName)
             strLines = objReader.ReadLine
 
-            i = 0
-            ID = 0
+            intStartPos = 0
             Do While IsNothing(strLines) = False
-                pobTraffic.Airports.Add(New clsAirport(strLines, pobTraffic.ICAOFileText, ID))
-                i = i + 1
+                pobTraffic.Airports.Add(New clsAirport(strLines, pobTraffic.ICAOFileText, intStartPos))
                 strLines = objReader.ReadLine
             Loop
 
@@ -216,23 +210,20 @@ Public Class frmMain
     Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
         Dim strLines As String
         Dim objReader As StreamReader
-        Dim i As Integer
 
         OpenFileDialog1.Title = "Import Aircrafts"
         OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
 
-        If OpenFileDialog1.ShowDialog = 1 Then
+        If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             ptfChanged = True
             objReader = New StreamReader(OpenFileDialog1.FileName)
             strLines = objReader.ReadLine
 
-            i = 0
             Do While IsNothing(strLines) = False
                 pobTraffic.Aircrafts.Add(New clsAircraft(strLines))
 
                 strLines = objReader.ReadLine
             Loop
-            i = i + 1
             objReader.Close()
         End If
 
