@@ -15,7 +15,7 @@ Partial Public Class frmAircraft
 
 	Private pobAircraft As clsAircraft = Nothing
 	Private pobTraffic As clsTraffic = Nothing
-    Private Sub frmAirport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAircraft_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Runs the check once so Save starts disabled while the title is empty.
         Change(sender, e)
         ComboBox1.Items.AddRange(pobTraffic.FSAircrafts)

@@ -19,20 +19,20 @@ Public Class frmAircrafts
 
 #Region " Displying "
   Private Sub frmAircrafts_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Dim obSimple As New MiveVia.Dialogs.SimpleProgressDialog("Loading Aircrafts in Memory to Table...", "Loading Aircrafts to Table ...")
+    Dim obProgress As New MiveVia.Dialogs.SimpleProgressDialog("Loading Aircrafts in Memory to Table...", "Loading Aircrafts to Table ...")
     Dim obAircraft As clsAircraft = Nothing
     Dim i As Int32 = 0
     lvwAircrafts.Items.Clear()
     For Each obAircraft In pobTraffic.Aircrafts
       i += 1
       ' Percentage of aircraft loaded, e.g. the 50th of 200 gives 25.
-      obSimple.Progress = i / pobTraffic.Aircrafts.Count * 100
+      obProgress.Progress = i / pobTraffic.Aircrafts.Count * 100
       ' Quotes are stripped only for display; the export writes Title unchanged.
       Dim obItem As ListViewItem = lvwAircrafts.Items.Add(obAircraft.Title.Replace("""", ""))
       obItem.SubItems.Add(obAircraft.Speed)
       obItem.Tag = obAircraft
     Next obAircraft
-    obSimple.Close()
+    obProgress.Close()
   End Sub
 #Region " Buttons "
   Private Sub cmdClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdClose.Click
@@ -41,7 +41,6 @@ Public Class frmAircrafts
 
   Private Sub cmdDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
     Dim Index As Int32 = 0
-    Dim obAircraft As clsAircraft
     For Index = 0 To lvwAircrafts.SelectedItems.Count - 1
       ' Removes the object held in Tag rather than an index, so list order need not match the
       ' collection.
@@ -86,7 +85,6 @@ Public Class frmAircrafts
     End If
   End Sub
 
-  ' Setup Mode Issue #184
   ' Exports the aircrafts as CSV file
   Private Sub cmdExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdExport.Click
     SaveFileDialog1.FileName = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Aircrafts.txt")

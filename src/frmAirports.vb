@@ -19,14 +19,14 @@ Public Class frmAirports
     Private Sub frmAirports_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim obProgress As New SimpleProgressDialog("Loading Airports in Memory to Table...", "Loading Airports to Table ...")
         Dim oAirport As clsAirport = Nothing
-        Dim logAirportCount As Integer = 0
+        Dim inAirportCount As Integer = 0
         ' Cleared first because add, edit and delete call this handler again to rebuild the list.
         lvwAirports.Items.Clear()
         For Each oAirport In pobTraffic.Airports
-            logAirportCount += 1
+            inAirportCount += 1
             ' Percentage of airports loaded so far, e.g. 3 of 12 gives 25. An empty collection
             ' never enters the loop, so there is no division by zero.
-            obProgress.Progress = logAirportCount / pobTraffic.Airports.Count * 100
+            obProgress.Progress = inAirportCount / pobTraffic.Airports.Count * 100
             With lvwAirports.Items.Add(oAirport.ICAOCode)
                 .SubItems.Add(oAirport.AirportName)
                 .SubItems.Add(oAirport.Latitude)
@@ -126,14 +126,13 @@ Public Class frmAirports
 
     End Sub
     Private Sub lvwAirports_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lvwAirports.KeyUp
-        Dim blnTrigger As Boolean = True
-        If e.Control = blnTrigger And e.KeyCode = Keys.O Then
+        If e.Control = True And e.KeyCode = Keys.O Then
             If Me.cmdEdit.Enabled Then Me.cmdEdit_Click(sender, e)
         End If
-        If e.Control = blnTrigger And e.KeyCode = Keys.N Then
+        If e.Control = True And e.KeyCode = Keys.N Then
             If Me.cmdAdd.Enabled Then Me.cmdAdd_Click(sender, e)
         End If
-        If (e.Control = blnTrigger And e.KeyCode = Keys.D) Or e.KeyCode = Keys.Delete Then
+        If (e.Control = True And e.KeyCode = Keys.D) Or e.KeyCode = Keys.Delete Then
             If Me.cmdDelete.Enabled Then Me.cmdDelete_Click(sender, e)
         End If
     End Sub

@@ -78,7 +78,7 @@ Partial Public Class frmArrivalsDepartures
         Dim obFlightPlan As clsFlightPlan = Nothing
         Dim obLeg As clsFlightPlanLeg = Nothing
 
-        Dim intLegCounter, intDayCounter As Integer
+        Dim intLegCounter, intHourCounter As Integer
         Dim lvwItem As ListViewItem
 
         For Each obFlightPlan In Me.pobTraffic.FlightPlans
@@ -92,11 +92,11 @@ Partial Public Class frmArrivalsDepartures
 
                     If obLeg.DestinationAirport = pobAirport.ICAOCode Then
                         'Arrival
-                        For intDayCounter = 0 To 23 Step obFlightPlan.RepeatPeriod
+                        For intHourCounter = 0 To 23 Step obFlightPlan.RepeatPeriod
                             Dim dteArrival As Date = obLeg.ArrivalTime
                             ' Only the time of day is shown, so times past midnight wrap around.
                             ' For example, 22:30 plus 6 hours shows as 04:30.
-                            Dim dteNewArrival As Date = dteArrival.AddHours(intDayCounter)
+                            Dim dteNewArrival As Date = dteArrival.AddHours(intHourCounter)
 
                             lvwItem = New ListViewItem(dteNewArrival.ToString("HH:mm:ss"))                          'Time
                             lvwItem.SubItems.Add("Arrival")                                                         'Arrival / Departure
@@ -125,7 +125,7 @@ Partial Public Class frmArrivalsDepartures
                             If intLegCounter + 1 <= (obFlightPlan.FlightLegs.Count - 1) Then
                                 'Standard
                                 Dim dteDeparture As Date = obFlightPlan.FlightLegs.Item(intLegCounter + 1).DepartureTime
-                                Dim dteNewDeparture As Date = dteDeparture.AddHours(intDayCounter)
+                                Dim dteNewDeparture As Date = dteDeparture.AddHours(intHourCounter)
 
                                 lvwItem = New ListViewItem(dteNewDeparture.ToString("HH:mm:ss"))
                                 lvwItem.SubItems.Add("Departure")
@@ -144,7 +144,7 @@ Partial Public Class frmArrivalsDepartures
                             Else
                                 'Flight to first point
                                 Dim dteDeparture As Date = obFlightPlan.FlightLegs.Item(0).DepartureTime
-                                Dim dteNewDeparture As Date = dteDeparture.AddHours(intDayCounter)
+                                Dim dteNewDeparture As Date = dteDeparture.AddHours(intHourCounter)
 
                                 lvwItem = New ListViewItem(dteNewDeparture.ToString("HH:mm:ss"))
                                 lvwItem.SubItems.Add("Departure")
@@ -301,13 +301,13 @@ Partial Public Class frmArrivalsDepartures
         ' position while that row still shows the edited plan; as the edit can change the plan's
         ' rows, the plan's first row is taken otherwise.
         Dim intCurrentIndex As Integer = Me.lvwArrDep.FocusedItem.Index
-        Dim objFlightPlan As New frmFlightPlan(Me.pobTraffic, Me.pobAirport.ICAOCode, Nothing)
+        Dim dlgFlightPlan As New frmFlightPlan(Me.pobTraffic, Me.pobAirport.ICAOCode, Nothing)
         ' Each row's Tag holds the clsFlightPlan it was built from.
-        objFlightPlan.FlightPlan = Me.lvwArrDep.FocusedItem.Tag
+        dlgFlightPlan.FlightPlan = Me.lvwArrDep.FocusedItem.Tag
 
-        If objFlightPlan.ShowDialog() = DialogResult.OK Then
+        If dlgFlightPlan.ShowDialog() = DialogResult.OK Then
             Me.Init()
-            If intCurrentIndex >= Me.lvwArrDep.Items.Count OrElse Not Me.lvwArrDep.Items.Item(intCurrentIndex).Tag Is objFlightPlan.FlightPlan Then intCurrentIndex = Me.lvwArrDep.Items.Cast(Of ListViewItem).ToList.FindIndex(Function(lvwItem) lvwItem.Tag Is objFlightPlan.FlightPlan)
+            If intCurrentIndex >= Me.lvwArrDep.Items.Count OrElse Not Me.lvwArrDep.Items.Item(intCurrentIndex).Tag Is dlgFlightPlan.FlightPlan Then intCurrentIndex = Me.lvwArrDep.Items.Cast(Of ListViewItem).ToList.FindIndex(Function(lvwItem) lvwItem.Tag Is dlgFlightPlan.FlightPlan)
             If intCurrentIndex = -1 Then Exit Sub
             Me.lvwArrDep.Items.Item(intCurrentIndex).Focused = True
             Me.lvwArrDep.Items.Item(intCurrentIndex).Selected = True

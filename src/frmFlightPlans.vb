@@ -241,7 +241,7 @@ Public Class frmFlightPlans
                 ' One line per listed plan holds AircraftID, registration, percent with "%", then
                 ' the repeat period and IFR/VFR as enum names. Period names HrNN become NHr, e.g.
                 ' Hr04 becomes 4Hr; other names pass unchanged.
-                Dim stFlightPlan As String = obFlightPlan.AircraftID & "," & obFlightPlan.AircraftRegistration & "," & obFlightPlan.TrafficPercent.ToString & "%," & CType(obFlightPlan.RepeatPeriod, clsFlightPlan.eRepeatPeriod).ToString.Replace("Hr01", "1Hr").Replace("Hr02", "2Hr").Replace("Hr04", "4Hr").Replace("Hr06", "6Hr").Replace("Hr08", "8Hr").Replace("Hr12", "12Hr").Replace("Hr24", "24Hr") & "," & CType(obFlightPlan.IFRVFR, clsFlightPlan.eIFRVFR).ToString
+                Dim stFlightPlan As String = obFlightPlan.AircraftID & "," & obFlightPlan.AircraftRegistration & "," & obFlightPlan.TrafficPercent.ToString & "%," & obFlightPlan.RepeatPeriod.ToString.Replace("Hr01", "1Hr").Replace("Hr02", "2Hr").Replace("Hr04", "4Hr").Replace("Hr06", "6Hr").Replace("Hr08", "8Hr").Replace("Hr12", "12Hr").Replace("Hr24", "24Hr") & "," & obFlightPlan.IFRVFR.ToString
                 For Each obLeg In obFlightPlan.FlightLegs
                     ' Weekly plans prefix each time with the day number, as "day/HH:mm:ss". An "@"
                     ' before the arrival marks a fixed arrival time. "R" means the call is by
@@ -353,7 +353,7 @@ Public Class frmFlightPlans
 
     Private Sub MenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem16.Click
         Dim obFlightPlan As clsFlightPlan = Nothing
-        Dim obLegNext As clsFlightPlanLeg = Nothing
+        Dim obLegPrevious As clsFlightPlanLeg = Nothing
         Dim obL As clsFlightPlanLeg = Nothing
         Dim inI As Integer = 0
         Dim obLVI As ListViewItem = Nothing
@@ -364,19 +364,19 @@ Public Class frmFlightPlans
             ' Not binds before And, so this only touches plans that are not weekly and are flagged
             ' StayTooShort.
             If Not obFlightPlan.RepeatPeriod = clsFlightPlan.eRepeatPeriod.Week And obFlightPlan.ErrorCode = clsFlightPlan.eWarning.StayTooShort Then
-                ' Each leg is checked against the leg before it (obLegNext), in order, so a shift
+                ' Each leg is checked against the leg before it (obLegPrevious), in order, so a shift
                 ' made here is seen by the next pair. A gap of 50 minutes or less, including a
                 ' departure before that arrival, moves the departure to 55 minutes after the
                 ' earlier arrival. The arrival moves by the same amount, which keeps the flight
                 ' time. Example: arrival 10:00, then a leg from 10:30 to 11:40, becomes 10:55 to
                 ' 12:05.
                 For inI = 1 To obFlightPlan.FlightLegs.Count - 1
-                    obLegNext = obFlightPlan.FlightLegs.Item(inI - 1)
+                    obLegPrevious = obFlightPlan.FlightLegs.Item(inI - 1)
                     obL = obFlightPlan.FlightLegs.Item(inI)
 
-                    If obL.DepartureTime.Subtract(obLegNext.ArrivalTime) <= New System.TimeSpan(0, 50, 0) Then
+                    If obL.DepartureTime.Subtract(obLegPrevious.ArrivalTime) <= New System.TimeSpan(0, 50, 0) Then
                         Dim dtOriginalOutTime = obL.DepartureTime
-                        obL.DepartureTime = obLegNext.ArrivalTime.Add(New System.TimeSpan(0, 55, 0))
+                        obL.DepartureTime = obLegPrevious.ArrivalTime.Add(New System.TimeSpan(0, 55, 0))
                         obL.ArrivalTime = obL.ArrivalTime.Add(obL.DepartureTime.Subtract(dtOriginalOutTime))
                     End If
                 Next
