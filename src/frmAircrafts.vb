@@ -17,7 +17,7 @@ Public Class frmAircrafts
     pobTraffic = obTraffic
   End Sub
 
-#Region " Displying "
+#Region " Displaying "
   Private Sub frmAircrafts_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Dim obProgress As New MiveVia.Dialogs.SimpleProgressDialog("Loading Aircrafts in Memory to Table...", "Loading Aircrafts to Table ...")
     Dim obAircraft As clsAircraft = Nothing

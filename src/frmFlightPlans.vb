@@ -354,7 +354,7 @@ Public Class frmFlightPlans
     Private Sub MenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem16.Click
         Dim obFlightPlan As clsFlightPlan = Nothing
         Dim obLegPrevious As clsFlightPlanLeg = Nothing
-        Dim obL As clsFlightPlanLeg = Nothing
+        Dim obLeg As clsFlightPlanLeg = Nothing
         Dim inI As Integer = 0
         Dim obLVI As ListViewItem = Nothing
 
@@ -372,12 +372,12 @@ Public Class frmFlightPlans
                 ' 12:05.
                 For inI = 1 To obFlightPlan.FlightLegs.Count - 1
                     obLegPrevious = obFlightPlan.FlightLegs.Item(inI - 1)
-                    obL = obFlightPlan.FlightLegs.Item(inI)
+                    obLeg = obFlightPlan.FlightLegs.Item(inI)
 
-                    If obL.DepartureTime.Subtract(obLegPrevious.ArrivalTime) <= New System.TimeSpan(0, 50, 0) Then
-                        Dim dtOriginalOutTime = obL.DepartureTime
-                        obL.DepartureTime = obLegPrevious.ArrivalTime.Add(New System.TimeSpan(0, 55, 0))
-                        obL.ArrivalTime = obL.ArrivalTime.Add(obL.DepartureTime.Subtract(dtOriginalOutTime))
+                    If obLeg.DepartureTime.Subtract(obLegPrevious.ArrivalTime) <= New System.TimeSpan(0, 50, 0) Then
+                        Dim dtOriginalOutTime = obLeg.DepartureTime
+                        obLeg.DepartureTime = obLegPrevious.ArrivalTime.Add(New System.TimeSpan(0, 55, 0))
+                        obLeg.ArrivalTime = obLeg.ArrivalTime.Add(obLeg.DepartureTime.Subtract(dtOriginalOutTime))
                     End If
                 Next
             End If
