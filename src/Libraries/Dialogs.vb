@@ -66,8 +66,12 @@ Namespace Global.MiveVia.Dialogs
             Invoke(New MethodInvoker(AddressOf CloseDialog))
         End Sub
 
+        ' Mono ignores Close while another window shown with ShowDialog is active; Dispose then
+        ' ends the window, and with it Application.Run and the thread. Close comes first, as it
+        ' leaves the keyboard with the window the caller works in.
         Private Sub CloseDialog()
             MyBase.Close()
+            If Not IsDisposed Then Dispose()
         End Sub
 
     End Class
