@@ -3,8 +3,8 @@ Imports System.Globalization
 Imports System.Threading
 
 ''' <summary>
-''' Edit > Flightplans: the list of an airport's plans in its three views, the warning image,
-''' delete and the printed pages.
+''' Edit > Flightplans: the list of an airport's plans in its three views, its loading dialog,
+''' the warning image, delete and the printed pages.
 ''' </summary>
 Public Class FlightPlansTests
 
@@ -98,6 +98,46 @@ Public Class FlightPlansTests
                       "AC#2,D-AIRB,50%,2Hr,IFR,00:00:00,00:40:00,250,F,200,EDDM,01:00:00,01:20:00,250,F,201,EDDF",
                       "AC#2,G-WEEK,100%,Week,IFR,1/08:00:00,1/09:30:00,300,R,0,EGLL,1/11:00:00,1/12:30:00,300,R,0,EDDF"}, IO.File.ReadAllLines(txFile))
         frmList.Close()
+    End Sub
+
+    Private Declare Function XOpenDisplay Lib "libX11" (ByVal ptName As IntPtr) As IntPtr
+    Private Declare Function XCloseDisplay Lib "libX11" (ByVal ptDisplay As IntPtr) As Integer
+    Private Declare Function XDefaultRootWindow Lib "libX11" (ByVal ptDisplay As IntPtr) As IntPtr
+    Private Declare Function XInternAtom Lib "libX11" (ByVal ptDisplay As IntPtr, ByVal txName As String, ByVal tfOnlyIfExists As Boolean) As IntPtr
+    Private Declare Function XChangeProperty Lib "libX11" (ByVal ptDisplay As IntPtr, ByVal ptWindow As IntPtr, ByVal ptProperty As IntPtr, ByVal ptType As IntPtr, ByVal inFormat As Integer, ByVal inMode As Integer, ByRef ptData As IntPtr, ByVal inElements As Integer) As Integer
+
+    ''' <summary>
+    ''' Does what a window manager does when a window becomes active: names it in the root
+    ''' window's _NET_ACTIVE_WINDOW, which Mono reads as the active form.
+    ''' </summary>
+    Private Sub SetActiveWindow(ByVal ptWindow As IntPtr)
+        Dim ptDisplay As IntPtr = XOpenDisplay(IntPtr.Zero)
+        XChangeProperty(ptDisplay, XDefaultRootWindow(ptDisplay), XInternAtom(ptDisplay, "_NET_ACTIVE_WINDOW", False), New IntPtr(33), 32, 0, ptWindow, 1)
+        XCloseDisplay(ptDisplay)
+    End Sub
+
+    <Fact>
+    Public Sub TheLoadingDialogEndsWhileTheListIsTheActiveModalWindow()
+        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+        Dim obTraffic As clsTraffic = LoadTraffic(Airports, Aircrafts, Plans)
+        Dim frm As New frmFlightPlans(obTraffic, obTraffic.Airports(0))
+        Dim tfActive As Boolean
+        Dim inOpen As Integer = -1
+        Answer(Of frmFlightPlans)(Sub(frmList)
+                                      SetActiveWindow(frmList.Handle)
+                                      Dim dtUntil As Date = Now.AddSeconds(5)
+                                      While Form.ActiveForm IsNot frmList And Now < dtUntil
+                                          Application.DoEvents()
+                                      End While
+                                      tfActive = Form.ActiveForm Is frmList
+                                      frmList.MenuItem11.PerformClick()
+                                      inOpen = Application.OpenForms.OfType(Of MiveVia.Dialogs.SimpleMessageDialog).Count
+                                      SetActiveWindow(IntPtr.Zero)
+                                      frmList.Close()
+                                  End Sub)
+        frm.ShowDialog()
+        Assert.True(tfActive)
+        Assert.Equal(0, inOpen)
     End Sub
 
     <Fact>
